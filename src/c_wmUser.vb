@@ -43,7 +43,7 @@ Public Class c_wmUser
     End Property
     ReadOnly Property filename_WithFolderNames As String
         Get
-            filename_WithFolderNames = Paths.replacePathByDisplayNames(p_fileName)
+            filename_WithFolderNames = Paths.replacePathByDisplayNames(filename)
         End Get
     End Property
 

@@ -84,7 +84,7 @@ Public Class frm_ProjectNew
 
       ' The project is made current before bOK is checked, so this runs even when createProject
       ' returns False.
-      oProjects(True) = sProject
+      oProjects.activeProject(True) = sProject
       If bOK Then
         MsgBox(ml("prj_success2", "Das Projekt wurde erfolgreich angelegt.") & vbCrLf & vbCrLf & sProject, MsgBoxStyle.Information, ml("prj_success1", "Projekt angelegt"))
         Me.DialogResult = Windows.Forms.DialogResult.OK
