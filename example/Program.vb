@@ -45,6 +45,8 @@ Module Program
                     For steps As Integer = 1 To 4
                         progress.wmSetContents(steps / 4, "Berechnung", String.Format("Schritt {0} von 4", steps))
                         progress.wmRefresh()
+                        ' The host's message loop would paint the window meanwhile.
+                        Windows.Forms.Application.DoEvents()
                         Threading.Thread.Sleep(500)
                     Next
                     progress.wmUnload()

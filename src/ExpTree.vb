@@ -26,17 +26,23 @@ Public Class ExpTree
         Dim rootNode As TreeNode = newFolderNode(path, path)
         Me.Nodes.Add(rootNode)
         addSubfolders(rootNode)
-        For Each node As TreeNode In rootNode.Nodes
-            addSubfolders(node)
-        Next
+        loadNextLevel(rootNode)
         If expandRoot Then rootNode.Expand()
     End Sub
 
     Protected Overrides Sub OnBeforeExpand(e As TreeViewCancelEventArgs)
-        For Each node As TreeNode In e.Node.Nodes
-            If node.Nodes.Count = 0 Then addSubfolders(node)
-        Next
+        loadNextLevel(e.Node)
         MyBase.OnBeforeExpand(e)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the subfolders of the node's children, so that each child shows whether it can be
+    ''' expanded.
+    ''' </summary>
+    Private Sub loadNextLevel(ByVal node As TreeNode)
+        For Each child As TreeNode In node.Nodes
+            If child.Nodes.Count = 0 Then addSubfolders(child)
+        Next
     End Sub
 
     Private Function newFolderNode(ByVal text As String, ByVal folder As String) As TreeNode

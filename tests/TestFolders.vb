@@ -26,6 +26,8 @@ Module TestFolders
     ''' Removes the program's and the user's settings files that wm_Projects and c_wmUser read.
     ''' </summary>
     Sub ResetSettings()
+        ' Only ever under the temporary HOME of the test command, never in a real user's folder.
+        Assert.StartsWith(Path.GetTempPath(), Basics.Paths.AlveNoDirectory)
         Directory.Delete(Basics.Paths.AlveNoDirectory, True)
         File.Delete(Basics.Paths.AlveNoIniFile)
     End Sub
