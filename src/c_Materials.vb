@@ -60,7 +60,8 @@ Public Class c_Materials
 	''' <summary>
 	''' Fills the property dictionaries from /materials/properties/property. Entries without id or
 	''' name are skipped; html, alias and description are optional. A duplicate or non-numeric id
-	''' throws, ending the read with propertiesRead False and the dictionaries partly filled.
+	''' throws, ending the read with propertiesRead False; a loaded file then reports readOK False
+	''' with the message in xmlError.
 	''' </summary>
 	Public Sub readProperties()
 		Me.propertiesRead = False
@@ -105,6 +106,10 @@ Public Class c_Materials
 			Me.propertiesRead = True
 		Catch ex As Exception
 			Me.propertiesRead = False
+			If Me.p_xPathNavigator IsNot Nothing Then
+				Me.p_XMLFileWellFormed = False
+				Me.p_XMLReadErrorMessage = ex.Message
+			End If
 		End Try
 	End Sub
 
@@ -271,18 +276,24 @@ Public Class c_Materials
 
 		Try
 			propertyList = New List(Of String)
-			' starts-with matches every material whose name begins with materialName, so a prefix
-			' lists the properties of all of them. A double quote in the name breaks the
-			' expression and gives Nothing.
-			propertyNavigator = Me.p_xPathNavigator.Select(String.Format("/materials/material[starts-with(@name," & ControlChars.Quote & "{0}" & ControlChars.Quote & ")]/property", materialName))
+			' Only the material of exactly that name; without a loaded file the list stays empty.
+			propertyNavigator = Me.p_xPathNavigator.Select(String.Format("/materials/material[@name={0}]/property", xPathLiteral(materialName)))
 			For Each propertyEntry As XPathNavigator In propertyNavigator
 				propertyList.Add(propertyEntry.GetAttribute("name", ""))
 			Next
 			Return propertyList
 
 		Catch ex As Exception
-			Return Nothing
+			Return New List(Of String)
 		End Try
+	End Function
+
+	''' <summary>
+	''' Gives text as an XPath string literal that may hold either quote: Balken 2" becomes
+	''' concat('','Balken 2"') and O'Neil becomes concat('','O',"'",'Neil').
+	''' </summary>
+	Private Function xPathLiteral(text As String) As String
+		Return "concat('','" & Replace(text, "'", "',""'"",'") & "')"
 	End Function
 
 	''' <summary>
@@ -333,7 +344,7 @@ Public Class c_Materials
 				propertyUnit = newValue.unit
 				Return newValue.value
 			Else
-				valueEntry = Me.p_xPathNavigator.SelectSingleNode(String.Format("/materials/material[starts-with(@name," & ControlChars.Quote & "{0}" & ControlChars.Quote & ")]/property[@name=" & ControlChars.Quote & "{1}" & ControlChars.Quote & "]", materialName, propertyName))
+				valueEntry = Me.p_xPathNavigator.SelectSingleNode(String.Format("/materials/material[@name={0}]/property[@name={1}]", xPathLiteral(materialName), xPathLiteral(propertyName)))
 
 
 				' Misses are not cached, so they repeat the XPath query.
@@ -348,7 +359,7 @@ Public Class c_Materials
 				newValue.value = CDbl(localise(valueEntry.SelectSingleNode("value").Value))
 				newValue.unit = propertyUnit
 				Me.p_ValueBuffer.Add(newKey, newValue)
-				Return localise(valueEntry.SelectSingleNode("value").Value)
+				Return newValue.value
 			End If
 		Catch ex As Exception
 			Return Nothing
@@ -376,6 +387,8 @@ Public Class c_Materials
 			Me.p_XMLReadErrorMessage = String.Empty
 			Return True
 		Catch ex As Exception
+			' Queries must not go on reading a previously loaded file.
+			Me.p_xPathNavigator = Nothing
 			Me.p_XMLFileWellFormed = False
 			Me.p_XMLReadErrorMessage = ex.Message
 			Return False
@@ -417,6 +430,7 @@ Public Class c_Materials
 		If dlg.DialogResult = DialogResult.OK Then
 
 		End If
+		dlg.Dispose()
 
 	End Sub
 

@@ -79,7 +79,8 @@ Public Class c_wmClipboard
 
     Dim bmp As Bitmap
     Using ms = New MemoryStream(imBytes)
-      bmp = Image.FromStream(ms)
+      ' A copy, because an image read from a stream needs that stream as long as it is used.
+      bmp = New Bitmap(Image.FromStream(ms))
     End Using
 
     SetData(bmp, CStr(Nothing))
@@ -107,6 +108,7 @@ Public Class c_wmClipboard
 
       End If
     Catch ex As Exception
+      Throw
     End Try
   End Sub
 

@@ -82,10 +82,8 @@ Public Class frm_ProjectNew
         Exit Sub
       End Try
 
-      ' The project is made current before bOK is checked, so this runs even when createProject
-      ' returns False.
-      oProjects.activeProject(True) = sProject
       If bOK Then
+        oProjects.activeProject(True) = sProject
         MsgBox(ml("prj_success2", "Das Projekt wurde erfolgreich angelegt.") & vbCrLf & vbCrLf & sProject, MsgBoxStyle.Information, ml("prj_success1", "Projekt angelegt"))
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

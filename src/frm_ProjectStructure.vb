@@ -397,8 +397,9 @@ Public Class frm_ProjectStructure
                 If posPrev = 0 Then
                     posPrev = 0
                 End If
+                ' The last segment ends at the text's end, as if a separator followed it.
                 If posNext = 0 Then
-                    posNext = .Text.Length - 1
+                    posNext = .Text.Length + 1
                 End If
 
 
@@ -456,7 +457,7 @@ Public Class frm_ProjectStructure
         Dim targetText As String = nodeTarget.FullPath.ToString()
         ' Unlike the context menu, this keeps the leading separator in the dragged text.
         ' tbxPattern_Leave removes it later.
-        targetText = Replace(targetText, nodeTarget.TreeView.TopNode.Text, "")
+        targetText = Replace(targetText, nodeTarget.TreeView.Nodes(0).Text, "")
 
         Me.DoDragDrop(targetText, DragDropEffects.Copy)
     End Sub

@@ -285,9 +285,7 @@ Public Class frm_projectLoadSave
             ' InstanceSelectedItem kopieren
             Dim i As ListViewItem = CType(sender, ListView).SelectedItems(0)
             tbxFileName.Text = i.Text
-            ' e is Nothing here, so an invalid name makes e.Cancel throw. The Catch ends the
-            ' handler before editor and comments are copied.
-            tbxFileName_Validating(tbxFileName, Nothing)
+            tbxFileName_Validating(tbxFileName, New CancelEventArgs)
             tbxEditor.Text = i.SubItems(2).Text
             tbxComment1.Text = i.SubItems(4).Text
             tbxComment2.Text = i.SubItems(5).Text
@@ -350,7 +348,7 @@ Public Class frm_projectLoadSave
         If aString.EndsWith(" ") Then
             e.Cancel = True
             ErrorProvider1.SetError(sender, "Dateiname endet mit einem Leerzeichen")
-            tbxFileName.Select(Len(tbxFileName.Text), 1)
+            tbxFileName.Select(Len(tbxFileName.Text) - 1, 1)
             tbxFileName.Focus()
             Return
         End If
@@ -390,16 +388,18 @@ Public Class frm_projectLoadSave
     ''' <param name="e"></param>
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Dim i As MsgBoxResult
+        ' The file of the selected list item, also in save mode where the name box may differ.
+        Dim selectedFile As String = ""
+        If ListView1.SelectedItems.Count > 0 Then selectedFile = IO.Path.Combine(projectFolder, ListView1.SelectedItems(0).Text & DEFAULT_EXTENSION)
         i = MsgBox("Datei " & ControlChars.NewLine & _
-                   IO.Path.GetFileName(fileName) & ControlChars.NewLine & _
+                   IO.Path.GetFileName(selectedFile) & ControlChars.NewLine & _
                    "wirklich löschen?", _
                    MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, "Wirklich löschen ?")
 
         If i = MsgBoxResult.Ok Then
             Try
-                ' In save mode fileName comes from tbxFileName, which selecting an item fills with
-                ' that item's name. If Delete throws, the list item stays.
-                IO.File.Delete(fileName)
+                ' If Delete throws, the list item stays.
+                IO.File.Delete(selectedFile)
                 ListView1.SelectedItems(0).Remove()
             Catch ex As Exception
                 MsgBox(ex.Message)

@@ -333,8 +333,8 @@ Public Class wm_Projects
             ' erste Klärung, ob untersucht werden muss
             '
             If searchPattern = p_storedSearchPattern And baseDir = p_storedBaseDir Then
-                ' The stored count is the number of listed projects, not the subfolder count, so a
-                ' change in either one rescans.
+                ' The stored count is the number of subfolders, so a folder added or removed
+                ' rescans.
                 If allDirs.GetLength(0) = p_storedDirEntries Then
                     ' verstrichene Zeit: 1286ms --> ALLERDINGS OHNE Dir-Einträge ZU ZÄHLEN ...
                     ' ==> M.E. akzeptabel ...
@@ -377,7 +377,7 @@ Public Class wm_Projects
             ' stored parameters
             p_storedBaseDir = baseDir
             p_storedSearchPattern = searchPattern
-            p_storedDirEntries = inx
+            p_storedDirEntries = allDirs.GetLength(0)
             storedProjectList = myList
         End If
         Return myList

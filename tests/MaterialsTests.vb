@@ -9,6 +9,8 @@ Public Class MaterialsTests
         p_materials.XMLFileName = Path.Combine(NewFolder(), "fehlt.xml")
         Assert.False(CBool(p_materials.readOK))
         Assert.StartsWith("File not found", CStr(p_materials.xmlError))
+        Assert.Empty(CType(p_materials.materialPropertyArray("C24"), String()))
+        Assert.Null(p_materials.materialProperty("C24", "fmk"))
 
         p_materials.XMLFileName = WriteFile(NewFolder(), "kaputt.xml", "<materials><material>")
         Assert.False(CBool(p_materials.readOK))
@@ -28,13 +30,26 @@ Public Class MaterialsTests
     <Fact>
     Public Sub ReadsValueWithUnitAndDisplayName()
         Dim name As String = "", unit As String = ""
-        Assert.Equal("24", p_materials.materialProperty("C24", 1, name, unit))
+        Assert.Equal(Of Object)(24.0, p_materials.materialProperty("C24", 1, name, unit))
         Assert.Equal("fmk", name)
         Assert.Equal("N/mm²", unit)
-        Assert.Equal("350", p_materials.materialProperty("C24", "rhok", unit))
+        Assert.Equal(Of Object)(24.0, p_materials.materialProperty("C24", "fmk"))
+        Assert.Equal(Of Object)(350.0, p_materials.materialProperty("C24", "rhok", unit))
         Assert.Equal("kg/m³", unit)
         Assert.Equal("ρk", p_materials.materialProperty("C24", -6))
         Assert.Equal(False, p_materials.materialProperty("C24", 99))
+    End Sub
+
+    <Fact>
+    Public Sub ReadsOnlyTheMaterialOfThatExactName()
+        p_materials.XMLFileName = WriteFile(NewFolder(), "m.xml", "<materials>",
+            "<material name=""C24 alt"" index=""1""><property name=""fmk""><value>99</value></property><property name=""alt""><value>1</value></property></material>",
+            "<material name=""C24"" index=""2""><property name=""fmk""><value>24</value></property></material>",
+            "<material name='Balken 2""' index=""3""><property name=""fmk""><value>7.5</value></property></material>", "</materials>")
+        Assert.Equal({"fmk"}, CType(p_materials.materialPropertyArray("C24"), String()))
+        Assert.Equal(Of Object)(24.0, p_materials.materialProperty("C24", "fmk"))
+        Assert.Equal({"fmk"}, CType(p_materials.materialPropertyArray("Balken 2"""), String()))
+        Assert.Equal(Of Object)(7.5, p_materials.materialProperty("Balken 2""", "fmk"))
     End Sub
 
     <Fact>
@@ -67,7 +82,7 @@ Public Class MaterialsTests
         Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
-            Assert.Equal("14,5", p_materials.materialProperty("C24", "ft0k"))
+            Assert.Equal(Of Object)(14.5, p_materials.materialProperty("C24", "ft0k"))
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try

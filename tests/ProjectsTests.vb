@@ -6,6 +6,18 @@ Public Class ProjectsTests
         Return nodes.Cast(Of Object).Select(Function(n) CStr(n.Text)).ToArray
     End Function
 
+    ''' <summary>
+    ''' Answers the next message box: its modal loop runs the timer, which closes the newest form.
+    ''' </summary>
+    Private Shared Sub answerMessageBox(answer As DialogResult)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   Application.OpenForms.Cast(Of Form).Last.DialogResult = answer
+                               End Sub
+        timer.Start()
+    End Sub
+
     <Fact>
     Public Sub KeepsProjectSettingsInSettingsFiles()
         ResetSettings()
@@ -119,6 +131,15 @@ Public Class ProjectsTests
             dialog.ToolStripMenuItem1.PerformClick()
             Assert.Equal(Path.Combine("2026", "A1"), dialog.tbxPattern.Text)
 
+            ' The buttons replace the segment at the cursor, also the last or only one.
+            dialog.tbxPattern.Text = "2026\A1"
+            dialog.tbxPattern.SelectionStart = 6
+            dialog.btnP.PerformClick()
+            Assert.Equal("2026\{p}", dialog.tbxPattern.Text)
+            dialog.tbxPattern.Text = "x"
+            dialog.btnY.PerformClick()
+            Assert.Equal("{y}", dialog.tbxPattern.Text)
+
             dialog.tbxPattern.Text = Path.Combine("2026", "{p}")
             dialog.tbxPattern.Focus()
             dialog.btnOK.Focus()
@@ -160,6 +181,23 @@ Public Class ProjectsTests
             Assert.Equal(Path.Combine(folder, "statik_1.wmdat"), dialog.fileName)
             Assert.Equal(Environment.UserName, dialog.editor)
             Assert.Equal("Erste", dialog.comment1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteFromListRemovesTheSelectedItemsFile()
+        Dim folder As String = NewFolder()
+        WriteFile(folder, "Alt.wmdat", "[Header]")
+        WriteFile(folder, "Neu.wmdat", "[Header]")
+        Using dialog As New ObdeZo.frm_projectLoadSave With {.projectFolder = folder, .modeSaving = True}
+            dialog.Show()
+            dialog.ListView1.Items("Alt").Selected = True
+            dialog.tbxFileName.Text = "Neu"
+            answerMessageBox(DialogResult.OK)
+            dialog.ToolStripMenuItem1.PerformClick()
+            Assert.False(File.Exists(Path.Combine(folder, "Alt.wmdat")))
+            Assert.True(File.Exists(Path.Combine(folder, "Neu.wmdat")))
+            Assert.Equal({"Neu"}, texts(dialog.ListView1.Items))
         End Using
     End Sub
 
