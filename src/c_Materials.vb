@@ -12,7 +12,7 @@ Public Class c_Materials
 	''' </summary>
 	Private Const MATDB_FILENAME As String = "wm_Material.xml"
 	Private p_XMLFileName As String
-	Private p_XMLFileWellFormed As String
+	Private p_XMLFileWellFormed As Boolean
 	Private p_XMLReadErrorMessage As String
 	Private p_xPathDocument As XPathDocument
 	Private p_xPathNavigator As XPathNavigator
@@ -29,7 +29,7 @@ Public Class c_Materials
 	''' </summary>
 	Friend propertyNames As New Dictionary(Of Integer, String)
 	Friend propertyNamesW As New Dictionary(Of Integer, String)
-	Friend PropertyAliases As New Dictionary(Of Integer, String)
+	Friend propertyAliases As New Dictionary(Of Integer, String)
 	Friend propertyDescriptions As New Dictionary(Of Integer, String)
 
 	Private Class cMaterialProperty
@@ -68,37 +68,36 @@ Public Class c_Materials
 		Try
 			Me.propertyNames.Clear()
 			Me.propertyNamesW.Clear()
-			Me.PropertyAliases.Clear()
+			Me.propertyAliases.Clear()
 			Me.propertyDescriptions.Clear()
 
 			For Each propertyEntry As XPathNavigator In Me.p_xPathNavigator.Select("/materials/properties/property")
-				Dim ID As Long = 0
+				Dim ID As Integer = 0
 				Dim propertyName As String = ""
 				Dim propertyNameW As String = ""
 				Dim propertyDescription As String = ""
 
-				Dim idNavigator As XPathNavigator
-				idNavigator = propertyEntry.SelectSingleNode("id")
-				If Not IsNothing(idNavigator) Then
-					ID = CLng(idNavigator.Value)
-					idNavigator = propertyEntry.SelectSingleNode("name")
-					If Not IsNothing(idNavigator) Then
-						propertyName = idNavigator.Value
-						Me.propertyNames.Add(CInt(ID), propertyName)
-						idNavigator = propertyEntry.SelectSingleNode("html")
-						If Not IsNothing(idNavigator) Then
-							propertyNameW = htmlToAscW(idNavigator.Value)
-							Me.propertyNamesW.Add(CInt(ID), propertyNameW)
+				Dim fieldNavigator As XPathNavigator
+				fieldNavigator = propertyEntry.SelectSingleNode("id")
+				If Not IsNothing(fieldNavigator) Then
+					ID = CInt(fieldNavigator.Value)
+					fieldNavigator = propertyEntry.SelectSingleNode("name")
+					If Not IsNothing(fieldNavigator) Then
+						propertyName = fieldNavigator.Value
+						Me.propertyNames.Add(ID, propertyName)
+						fieldNavigator = propertyEntry.SelectSingleNode("html")
+						If Not IsNothing(fieldNavigator) Then
+							propertyNameW = htmlToAscW(fieldNavigator.Value)
+							Me.propertyNamesW.Add(ID, propertyNameW)
 						End If
-						idNavigator = propertyEntry.SelectSingleNode("alias")
-						If Not IsNothing(idNavigator) Then
-							propertyNameW = idNavigator.Value
-							Me.PropertyAliases.Add(CInt(ID), propertyNameW)
+						fieldNavigator = propertyEntry.SelectSingleNode("alias")
+						If Not IsNothing(fieldNavigator) Then
+							Me.propertyAliases.Add(ID, fieldNavigator.Value)
 						End If
-						idNavigator = propertyEntry.SelectSingleNode("description")
-						If Not IsNothing(idNavigator) Then
-							propertyDescription = idNavigator.Value
-							Me.propertyDescriptions.Add(CInt(ID), propertyDescription)
+						fieldNavigator = propertyEntry.SelectSingleNode("description")
+						If Not IsNothing(fieldNavigator) Then
+							propertyDescription = fieldNavigator.Value
+							Me.propertyDescriptions.Add(ID, propertyDescription)
 						End If
 					End If
 				End If
@@ -339,7 +338,6 @@ Public Class c_Materials
 
 			End Try
 			If resultFound Then
-				newValue = New cMaterialProperty
 				newValue = Me.p_ValueBuffer.Item(newKey)
 				propertyUnit = newValue.unit
 				Return newValue.value
@@ -376,9 +374,9 @@ Public Class c_Materials
 	End Function
 
 	''' <summary>
-	''' Returns a Boolean boxed as Object; a failure keeps its message for xmlError.
+	''' A failure keeps its message for xmlError.
 	''' </summary>
-	Private Function loadXML() As Object
+	Private Function loadXML() As Boolean
 
 		Try
 			Me.p_xPathDocument = New XPathDocument(XMLFileName)
@@ -400,12 +398,11 @@ Public Class c_Materials
 		Get
 			' Checked on every read, so a file removed after loading reports False.
 			If Not System.IO.File.Exists(XMLFileName) Then
-				Me.p_XMLFileWellFormed = CStr(False)
+				Me.p_XMLFileWellFormed = False
 				Me.p_XMLReadErrorMessage = String.Format("File not found: {0}", XMLFileName)
 				Return False
 			End If
-			' The field is a String; CBool parses the stored "True" or "False".
-			Return CBool(Me.p_XMLFileWellFormed)
+			Return Me.p_XMLFileWellFormed
 		End Get
 	End Property
 

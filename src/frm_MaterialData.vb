@@ -15,8 +15,8 @@ Public Class frm_MaterialData
 			column.HeaderText = p_materials.materialProperty("", -id)
 			If p_materials.propertyDescriptions.ContainsKey(id) Then
 				column.ToolTipText = p_materials.propertyDescriptions(id)
-			ElseIf p_materials.PropertyAliases.ContainsKey(id) Then
-				column.ToolTipText = p_materials.PropertyAliases(id)
+			ElseIf p_materials.propertyAliases.ContainsKey(id) Then
+				column.ToolTipText = p_materials.propertyAliases(id)
 			End If
 			dgvMaterials.Columns.Add(column)
 		Next
