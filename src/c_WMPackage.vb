@@ -86,30 +86,29 @@ Public Class c_WMPackage
         Call readPackages() ' read if not already read
         Try
             Dim i As Integer = 0
-            Dim j As Object
+            Dim menuFileName As Object
             ' ''add main package
-            j = readPackageEntry(p_store(2, i), "Files", "Menu")
-            Path.GetDirectoryName(p_store(2, i))
-            If Not (IsError(j)) Then
-                out = fileToStr(Path.Combine(Path.GetDirectoryName(p_store(2, i)), j)) ' add mainmenu 
+            menuFileName = readPackageEntry(p_store(2, i), "Files", "Menu")
+            If Not (IsError(menuFileName)) Then
+                out = fileToStr(Path.Combine(Path.GetDirectoryName(p_store(2, i)), menuFileName)) ' add mainmenu 
             End If
 
             ' ''check if sec packages are active and add them to the end
-            Dim onlyAdd As String = ""
+            Dim packageMenu As String = ""
             Dim placeHolder As String = ""
             Dim notPlaced As String = ""
             For i = LBound(p_store, 2) + 1 To UBound(p_store, 2)
-                j = readPackageEntry(p_store(2, i), "Files", "Menu")
-                If Not (IsError(j)) Then
+                menuFileName = readPackageEntry(p_store(2, i), "Files", "Menu")
+                If Not (IsError(menuFileName)) Then
                     placeHolder = MENU_PACKAGEPLACEHOLDER_PREFIX & MENU_PACKAGEPLACEHOLDER & p_store(0, i) & MENU_PACKAGEPLACEHOLDER_SUFFIX
-                    onlyAdd = fileToStr(Path.Combine(Path.GetDirectoryName(p_store(2, i)), j)) ' add submenu if available 
+                    packageMenu = fileToStr(Path.Combine(Path.GetDirectoryName(p_store(2, i)), menuFileName)) ' add submenu if available 
                     If (InStr(1, out, placeHolder) > 0) Then
                         ' Replace substitutes every occurrence of the placeholder, so a menu can
                         ' appear more than once.
-                        out = Replace(out, placeHolder, onlyAdd)
+                        out = Replace(out, placeHolder, packageMenu)
                     Else
                         ' Menus without a placeholder are collected in ascending AppId order.
-                        notPlaced = notPlaced & onlyAdd ' add to end
+                        notPlaced = notPlaced & packageMenu ' add to end
                     End If
                 End If
             Next
@@ -133,10 +132,10 @@ Public Class c_WMPackage
             Dim s As String = menustring()
 
             ' An existing file is overwritten, and the header line comes before the menu text.
-            Using writer_c_objdatEN As StreamWriter = New StreamWriter(destFileName) 'default buffer size
-                writer_c_objdatEN.WriteLine("' menu compiled from packages")
-                writer_c_objdatEN.Write(s)
-                writer_c_objdatEN.Close()
+            Using writer As StreamWriter = New StreamWriter(destFileName) 'default buffer size
+                writer.WriteLine("' menu compiled from packages")
+                writer.Write(s)
+                writer.Close()
             End Using
             Return True
         Catch ex As Exception
@@ -148,10 +147,10 @@ Public Class c_WMPackage
     Function readPackages()
         Dim dirName As String
         Dim filename As String
-        Dim n As Integer, m As Integer
+        Dim n As Integer
         Dim i As Integer
         Dim pkgname As Object, appid As Object
-        Dim db As New Dictionary(Of Int16, String)
+        Dim packageFiles As New Dictionary(Of Int16, String)
         ' Packages are read once per instance; later calls return the cached table.
         If (p_packagesRead) Then Return p_store
 
@@ -164,8 +163,8 @@ Public Class c_WMPackage
                         appid = readPackageEntry(filename, "Package", "AppId")
                         ' The first .pkg found for an AppId wins. Later files with the same AppId
                         ' in other folders are ignored.
-                        If Not db.ContainsKey(appid) Then
-                            db.Add(appid, filename)
+                        If Not packageFiles.ContainsKey(appid) Then
+                            packageFiles.Add(appid, filename)
                             n = n + 1
                         End If
                     Next
@@ -174,16 +173,16 @@ Public Class c_WMPackage
 
             ' second loop to sort
             ReDim p_store(2, n - 1)
-            Dim keys As List(Of Int16) = db.Keys.ToList()
+            Dim keys As List(Of Int16) = packageFiles.Keys.ToList()
             ' Sorting puts the lowest AppId in column 0, which menustring treats as the main
             ' package.
             keys.Sort()
             i = 0
             For Each key As Int16 In keys
-                pkgname = readPackageEntry(db(key), "Package", "Name")
+                pkgname = readPackageEntry(packageFiles(key), "Package", "Name")
                 p_store(0, i) = key
                 p_store(1, i) = pkgname
-                p_store(2, i) = db(key)
+                p_store(2, i) = packageFiles(key)
                 i += 1
             Next
             ' The flag is set only after a full read. After a failure the next call reads again
