@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 Public Class c_wmClipboard
 
 
-  Private p_clipboadOpen As Boolean
+  Private p_clipboardOpen As Boolean
   'Clipboard
   Public Sub setText(textData As String)
     Clipboard.SetData(DataFormats.Text, textData)
@@ -57,8 +57,6 @@ Public Class c_wmClipboard
     ' Without an image on the clipboard the result is an empty string, not an error.
     If Clipboard.ContainsImage() Then
 
-      Dim memStream As New MemoryStream()
-
       Dim bmp As Image = Clipboard.GetImage()
 
       retStr = Convert.ToBase64String(CType(ToStream(bmp, ImageFormat.Bmp), MemoryStream).ToArray())
@@ -83,7 +81,7 @@ Public Class c_wmClipboard
       bmp = New Bitmap(Image.FromStream(ms))
     End Using
 
-    SetData(bmp, CStr(Nothing))
+    SetData(bmp, Nothing)
   End Sub
 
 
@@ -116,9 +114,9 @@ Public Class c_wmClipboard
   Sub xLock()
     Try
       ' OpenClipboard returns nonzero only when the clipboard was opened.
-      p_clipboadOpen = (clipBoardDLL.OpenClipboard(0) <> 0)
+      p_clipboardOpen = (clipBoardDLL.OpenClipboard(0) <> 0)
     Catch ex As Exception
-      p_clipboadOpen = True
+      p_clipboardOpen = True
     End Try
   End Sub
 
@@ -128,7 +126,7 @@ Public Class c_wmClipboard
     Catch ex As Exception
     End Try
     ' Cleared even if closing failed.
-    p_clipboadOpen = False
+    p_clipboardOpen = False
   End Sub
 
 
