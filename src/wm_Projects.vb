@@ -11,7 +11,7 @@ System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropSer
 Public Class wm_Projects
     ' user and project information
     '
-    Private p_projectsDirectory As String
+    Private p_activeProject As String
     Private p_searchPattern As String
     Private p_storedSearchPattern As String
     Private p_storedBaseDir As String
@@ -136,8 +136,8 @@ Public Class wm_Projects
         Dim ptrBuffer As IntPtr = System.Runtime.InteropServices.Marshal.AllocHGlobal(iBufferSize)
         ' Info level 2 asks for the remote-name layout that has three strings, which MyUNC mirrors
         ' field by field.
-        Dim retVall As Integer = WNetGetUniversalName(sFilePath, 2, ptrBuffer, iBufferSize)
-        If retVall = 0 Then
+        Dim returnCode As Integer = WNetGetUniversalName(sFilePath, 2, ptrBuffer, iBufferSize)
+        If returnCode = 0 Then
             Dim myObject As MyUNC
             myObject = New MyUNC
             System.Runtime.InteropServices.Marshal.PtrToStructure(ptrBuffer, myObject)
@@ -167,7 +167,7 @@ Public Class wm_Projects
             .iniFileName = Paths.AlveNoIniFile
             .userIniFileName = Paths.AlveNoUserIniFile
         End With
-        Me.p_projectsDirectory = Nothing
+        Me.p_activeProject = Nothing
         Me.p_searchPattern = Nothing
     End Sub
 
@@ -191,17 +191,17 @@ Public Class wm_Projects
         Get
             ' refresh defaults to True, so the settings file is re-read on every plain access.
             ' Passing False reuses the stored name.
-            If IsNothing(Me.p_projectsDirectory) Or refresh Then
-                Me.p_projectsDirectory = Me.myINI.getINI(INIFILE_SECTION_PROJECT, INIFILE_KEY_PROJECT, "", False, False)
+            If IsNothing(Me.p_activeProject) Or refresh Then
+                Me.p_activeProject = Me.myINI.getINI(INIFILE_SECTION_PROJECT, INIFILE_KEY_PROJECT, "", False, False)
                 ' An empty or missing entry counts as "Standard", so the getter never returns an
                 ' empty name.
-                If Me.p_projectsDirectory = "" Then Me.p_projectsDirectory = INIFILE_PROJECT_STANDARD
+                If Me.p_activeProject = "" Then Me.p_activeProject = INIFILE_PROJECT_STANDARD
             End If
-            Return Me.p_projectsDirectory
+            Return Me.p_activeProject
         End Get
         Set(ByVal value As String)
             myINI.writeINI(INIFILE_SECTION_PROJECT, INIFILE_KEY_PROJECT, value)
-            Me.p_projectsDirectory = value
+            Me.p_activeProject = value
         End Set
     End Property
 
@@ -252,11 +252,11 @@ Public Class wm_Projects
     Public Function getProjectList(Optional ByVal baseDir As String = Nothing, _
     Optional ByVal searchPattern As String = Nothing) As List(Of String)
 
-        Dim inx As Integer
-        Dim inx2 As Integer
+        Dim projectCount As Integer
+        Dim separatorPosition As Integer
         Dim baseDirectory As String
         Dim shortPattern As String
-        Dim occuranceOfpRef As Integer
+        Dim projectPlaceholderPosition As Integer
         Dim myList As List(Of String)
         Dim allDirs() As String
 
@@ -270,28 +270,27 @@ Public Class wm_Projects
             searchPattern = Me.projectSearchPattern
         End If
 
-        inx = 0
-        inx2 = 1
+        projectCount = 0
         ' "{y}" becomes the current year, so such a pattern points to a different folder each
         ' year, and it also changes the cached pattern.
         searchPattern = Replace(searchPattern, "{y}", Now.Year)
-        occuranceOfpRef = InStr(inx2, searchPattern, "{p}")
-        If occuranceOfpRef = 0 Then
+        projectPlaceholderPosition = InStr(1, searchPattern, "{p}")
+        If projectPlaceholderPosition = 0 Then
             baseDirectory = baseDir
             shortPattern = ""
         Else
             ' "{p}" at position 1 or 2, as in "{p}" or "\{p}", has no parent folder in front of
             ' it.
-            If occuranceOfpRef <= 2 Then
+            If projectPlaceholderPosition <= 2 Then
                 baseDirectory = baseDir
             Else
                 ' Drops "{p}" and the one separator before it. For "Archiv\{p}\pdf", "{p}" sits at
                 ' 8, so Left(…, 6) gives "Archiv".
-                baseDirectory = IO.Path.Combine(baseDir, Strings.Left(searchPattern, occuranceOfpRef - 2))
+                baseDirectory = IO.Path.Combine(baseDir, Strings.Left(searchPattern, projectPlaceholderPosition - 2))
             End If
             ' Skips "{p}" and the one character after it. For the same pattern, Mid(…, 12) gives
             ' "pdf", so a folder counts only if it has a "pdf" subfolder.
-            shortPattern = Strings.Mid(searchPattern, occuranceOfpRef + 1 + Len("{p}"))
+            shortPattern = Strings.Mid(searchPattern, projectPlaceholderPosition + 1 + Len("{p}"))
         End If
 
         If Not IO.Directory.Exists(baseDirectory) Then
@@ -319,15 +318,9 @@ Public Class wm_Projects
 
         End If
 
-        myList = New List(Of String)
-
-
         Try
-            Dim myStopwatch As New Stopwatch
-            myStopwatch.Start()
             ' suche alle Dir-Einträge
             allDirs = IO.Directory.GetDirectories(baseDirectory)
-            Dim t1 As Long = myStopwatch.ElapsedMilliseconds
             ' --> 1300ms
 
             ' erste Klärung, ob untersucht werden muss
@@ -342,7 +335,6 @@ Public Class wm_Projects
                 End If
             End If
 
-            myStopwatch.Restart()
             ' ... und dann nach Muster untersuchen
 
             If shortPattern = "" Then
@@ -351,15 +343,15 @@ Public Class wm_Projects
                 Next
                 ' verstrichene Zeit: 1300ms
 
-                inx = allDirs.Count
+                projectCount = allDirs.Count
             Else
 
                 For Each d As String In allDirs
                     ' shortPattern is taken relative to each subfolder.
                     If IO.Directory.Exists(System.IO.Path.Combine(d, shortPattern)) Then
-                        inx2 = InStrRev(d, IO.Path.DirectorySeparatorChar)
-                        myList.Add(Mid(d, inx2 + 1))
-                        inx += 1
+                        separatorPosition = InStrRev(d, IO.Path.DirectorySeparatorChar)
+                        myList.Add(Mid(d, separatorPosition + 1))
+                        projectCount += 1
                     End If
                 Next
             End If
@@ -368,7 +360,7 @@ Public Class wm_Projects
 
         ' Nothing found, or an exception swallowed above, gives the single entry "-". The cache is
         ' left as it was in that case.
-        If inx = 0 Then
+        If projectCount = 0 Then
             myList.Add("-")
         Else
             ' Sorting happens before caching, so a cache hit returns the same sorted list object,
@@ -512,12 +504,10 @@ Public Class wm_Projects
 
         Dim myIni As c_wmINI
         Dim headerColl As New Collection
-        Dim myDateTime As Date
         Dim myValue
 
         myIni = New c_wmINI
         myIni.iniFileName = iniFileName
-        myDateTime = Now()
 
         ' Each header value carries a type tag like "(double)" in front. Untagged values are
         ' returned as the raw string.
@@ -533,14 +523,13 @@ Public Class wm_Projects
                     myValue = Microsoft.VisualBasic.Mid(myValue, Len(WMPRJ_WMDAT_BOOLEAN) + 1)
                     ' Only "1" after the tag gives True. Anything else, including "true", gives
                     ' False.
-                    If myValue = "1" Then
+                    If myValue = WMPRJ_WMDAT_DATA_TRUE Then
                         myValue = True
                     Else
                         myValue = False
                     End If
 
                 ElseIf InStr(1, myValue, WMPRJ_WMDAT_DATE) = 1 Then
-                    myDateTime = Now()
                     ' The number is an OLE Automation date. Val reads the leading digits with "."
                     ' as the decimal point and yields 0 when there are none.
                     myValue = Date.FromOADate(Val(Microsoft.VisualBasic.Mid(myValue, Len(WMPRJ_WMDAT_DATE) + 1)))
