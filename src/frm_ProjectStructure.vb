@@ -1,10 +1,10 @@
 Public Class frm_ProjectStructure
     ''' <summary>
-    ''' DELIM_1 separates a folder from its pattern and DELIM_2 separates entries. "A**{y}\{p}??B**"
-    ''' holds folder A with pattern {y}\{p} and folder B with an empty pattern.
+    ''' PATTERN_DELIMITER separates a folder from its pattern and ENTRY_DELIMITER separates entries.
+    ''' "A**{y}\{p}??B**" holds folder A with pattern {y}\{p} and folder B with an empty pattern.
     ''' </summary>
-    Const DELIM_1 As String = "**"
-    Const DELIM_2 As String = "??"
+    Const PATTERN_DELIMITER As String = "**"
+    Const ENTRY_DELIMITER As String = "??"
 
     ' Objekt für die Projektliste
     Private p_WMProjects = New wm_Projects
@@ -84,8 +84,7 @@ Public Class frm_ProjectStructure
     Private Sub updateProjectList()
         ' Projektliste aktualisieren
         Dim anzahl As Integer = 0
-        Dim prjList As New List(Of String)
-        prjList = p_WMProjects.
+        Dim prjList As List(Of String) = p_WMProjects.
                 getProjectList(Me.cbxBaseFolder.Text, Me.tbxPattern.Text)
         Me.TreeViewProjectList.Nodes.Clear()
         Try
@@ -205,9 +204,9 @@ Public Class frm_ProjectStructure
         Dim sPathSettings = My.Settings.PathSettings
         Me.pathSettings = New SortedDictionary(Of String, String)
 
-        Dim pathList() As String = Split(sPathSettings, DELIM_2)
+        Dim pathList() As String = Split(sPathSettings, ENTRY_DELIMITER)
         For ip As Integer = 0 To pathList.Length - 1
-            Dim settings() As String = Split(pathList(ip), DELIM_1)
+            Dim settings() As String = Split(pathList(ip), PATTERN_DELIMITER)
             Dim K As String = ""
             Dim v As String = ""
             If settings.Length >= 1 Then
@@ -297,15 +296,15 @@ Public Class frm_ProjectStructure
 
         For Each kvp As KeyValuePair(Of String, String) In Me.pathSettings
             If sPathSettings.Length > 0 Then
-                sPathSettings &= DELIM_2
+                sPathSettings &= ENTRY_DELIMITER
             End If
             ' Only the folder shown in the combo box gets the pattern currently typed. All other
             ' entries keep their stored pattern.
             If kvp.Key = Me.cbxBaseFolder.Text Then
-                sPathSettings &= kvp.Key & DELIM_1 & _
+                sPathSettings &= kvp.Key & PATTERN_DELIMITER & _
                     Me.tbxPattern.Text
             Else
-                sPathSettings &= kvp.Key & DELIM_1 & kvp.Value
+                sPathSettings &= kvp.Key & PATTERN_DELIMITER & kvp.Value
             End If
         Next
         My.Settings.PathSettings = sPathSettings
@@ -394,9 +393,6 @@ Public Class frm_ProjectStructure
                     posPrev = InStrRev(.Text, "\", .SelectionStart)
                     posNext = InStr(.SelectionStart, .Text, "\")
                 End If
-                If posPrev = 0 Then
-                    posPrev = 0
-                End If
                 ' The last segment ends at the text's end, as if a separator followed it.
                 If posNext = 0 Then
                     posNext = .Text.Length + 1
@@ -453,11 +449,11 @@ Public Class frm_ProjectStructure
     Private Sub ExpTree1_ItemDrag(sender As Object, e As ItemDragEventArgs) _
         Handles ExpTree1.ItemDrag
 
-        Dim nodeTarget As TreeNode = DirectCast(e.Item, TreeNode)
-        Dim targetText As String = nodeTarget.FullPath.ToString()
+        Dim draggedNode As TreeNode = DirectCast(e.Item, TreeNode)
+        Dim targetText As String = draggedNode.FullPath
         ' Unlike the context menu, this keeps the leading separator in the dragged text.
         ' tbxPattern_Leave removes it later.
-        targetText = Replace(targetText, nodeTarget.TreeView.Nodes(0).Text, "")
+        targetText = Replace(targetText, draggedNode.TreeView.Nodes(0).Text, "")
 
         Me.DoDragDrop(targetText, DragDropEffects.Copy)
     End Sub
