@@ -178,7 +178,7 @@ Public Class frm_projectLoadSave
     ''' </summary>
     Private Sub RefreshFileList()
         Dim aProject = New wm_Projects()
-        Dim aCol As Collection = New Collection()
+        Dim aCol As Collection
         Dim i As Integer = 0
         Dim aDirInfo = New IO.DirectoryInfo(projectFolder)
         Dim aFileInfo As IO.FileInfo
@@ -202,7 +202,7 @@ Public Class frm_projectLoadSave
                     ListView1.Items.Add(aListItem)
                     i += 1
                     aCol = aProject.wm_prjGetFileHeader(aFileInfo.FullName)
-                    Dim aDate As Date = New Date()
+                    Dim aDate As Date
                     If aCol.Contains("Date") Then
                         aDate = aCol("Date")
                     Else
@@ -248,11 +248,7 @@ Public Class frm_projectLoadSave
                 Next
             Else
                 For j As Integer = 0 To .Columns.Count - 1
-                    If j <= 3 Then
-                        .Columns(j).AutoResize(ColumnHeaderAutoResizeStyle.ColumnContent)
-                    Else
-                        .Columns(j).AutoResize(ColumnHeaderAutoResizeStyle.ColumnContent)
-                    End If
+                    .Columns(j).AutoResize(ColumnHeaderAutoResizeStyle.ColumnContent)
                 Next
             End If
 
@@ -267,7 +263,7 @@ Public Class frm_projectLoadSave
         e.Cancel = False
     End Sub
 
-    Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_projectLoadSave_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Runs the setter again so the save and load controls are shown or hidden to match
         ' p_modeSaving when the form first appears.
         modeSaving = p_modeSaving     'neu Laufzeit-Property setzen
