@@ -94,7 +94,7 @@ Public Class frm_ProjectNew
     End If
   End Sub
 
-  Private Function ml(p1 As String, p2 As String) As String
-    Return p2
+  Private Function ml(textId As String, defaultText As String) As String
+    Return defaultText
   End Function
 End Class
