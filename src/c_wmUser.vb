@@ -48,9 +48,7 @@ Public Class c_wmUser
     End Property
 
     Function ReplaceByKnownFolderNames(foldername) As String
-        Dim res = Paths.replacePathByDisplayNames(foldername)
-
-        Return res
+        Return Paths.replacePathByDisplayNames(foldername)
     End Function
 
 
@@ -290,9 +288,7 @@ Public Class encodedStreamReader
         If p_deCode = False Then
             Return p_SR.ReadLine()
         Else
-            Dim text As String
-            text = p_SR.ReadLine()
-            Return tcrypt(text)
+            Return tcrypt(p_SR.ReadLine())
         End If
     End Function
     Public ReadOnly Property EndOfStream() As Boolean
