@@ -370,7 +370,7 @@ Public Class c_Materials
 	''' </summary>
 	Private Function localise(numberString As String) As String
 		Return Replace(numberString, ".",
-					   Mid(String.Format(1.23, "0.0"), 2, 1))
+					   Mid(Format(1.23, "0.0"), 2, 1))
 	End Function
 
 	''' <summary>
